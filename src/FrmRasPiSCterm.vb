@@ -71,7 +71,7 @@ Public Class FrmRasPiSCterm
         End
     End Sub
 
-    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged, ComboBox1.SelectedIndexChanged
         TextBox1.Text = CType(ComboBox1.SelectedItem, String)
     End Sub
 
