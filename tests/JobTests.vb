@@ -5,13 +5,13 @@ Public Class JobTests
     Private Const Spare As String = "/dev/ttyUSBRasPiSpare"
 
     ' Mono's SerialPort does not join the form's components, so the port is closed by clearing
-    ' TextBox1, as PoartClose does; socat then ends and the stand-in serves the port anew.
+    ' TextBox1, as PoartClose does.
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each form As FrmRasPiSCterm In Application.OpenForms.Cast(Of Form).ToArray()
             form.TextBox1.Text = ""
             form.Close()
         Next
-        Threading.Thread.Sleep(500)
+        PiStandIn.AwaitNewPort()
     End Sub
 
     Private Shared Function Items(ByVal list As IEnumerable) As String()
@@ -70,8 +70,7 @@ Public Class JobTests
         form.Button14.PerformClick()
         Assert.Equal("Port Close", form.Label1.Text)
         Assert.False(form.Button3.Enabled OrElse form.Button14.Enabled)
-        Threading.Thread.Sleep(500)
-        PiStandIn.WaitFor(Function() IO.File.Exists(PiStandIn.Port))
+        PiStandIn.AwaitNewPort()
         form.ListBox1.Items.Clear()
         form.ListBox2.SelectedItem = PiStandIn.Port
         Assert.Equal("Port Open", form.Label1.Text)
@@ -194,6 +193,10 @@ Public Class JobTests
         Assert.Equal("23", form.TextBox4.Text)
     End Sub
 
+    Private Shared Function LedButtons(ByVal form As FrmRasPiSCterm) As Button()
+        Return {form.Button15, form.Button16, form.Button17, form.Button18, form.Button19, form.Button20, form.Button21, form.Button22}
+    End Function
+
     Private Shared Function GpioSetting() As FrmRasPiSCterm
         Dim form As FrmRasPiSCterm = PiStandIn.LogIn(True)
         form.Button23.PerformClick()
@@ -205,7 +208,7 @@ Public Class JobTests
     Public Sub GpioSettingExportsTheFirstFourPinsAndEnablesTheLedButtons()
         Dim form As FrmRasPiSCterm = GpioSetting()
         Assert.Equal({"22", "23", "24", "25"}, Items(form.ListBox4.Items))
-        Assert.True({form.Button15, form.Button16, form.Button17, form.Button18, form.Button19, form.Button20, form.Button21, form.Button22}.All(Function(b) b.Enabled))
+        Assert.True(LedButtons(form).All(Function(b) b.Enabled))
     End Sub
 
     <Fact>
@@ -235,7 +238,7 @@ Public Class JobTests
         PiStandIn.WaitFor(Function() Not Directory.Exists(Path.Combine(PiStandIn.Root, "sys/class/gpio/gpio25")))
         Assert.Empty(Directory.GetDirectories(Path.Combine(PiStandIn.Root, "sys/class/gpio")))
         Assert.Empty(form.ListBox4.Items)
-        Assert.False({form.Button15, form.Button16, form.Button17, form.Button18, form.Button19, form.Button20, form.Button21, form.Button22}.Any(Function(b) b.Enabled))
+        Assert.False(LedButtons(form).Any(Function(b) b.Enabled))
     End Sub
 
     ' END ends the whole process, so it is clicked in the program as started on its own.

@@ -27,6 +27,12 @@ Public Class PiStandIn
         Loop
     End Sub
 
+    ' Once the port is closed, socat ends and the stand-in links the port anew.
+    Public Shared Sub AwaitNewPort()
+        Threading.Thread.Sleep(500)
+        WaitFor(Function() File.Exists(Port))
+    End Sub
+
     Public Shared Function LastRow(ByVal form As FrmRasPiSCterm) As String
         If form.ListBox1.Items.Count = 0 Then Return ""
         Return CStr(form.ListBox1.Items(form.ListBox1.Items.Count - 1))
@@ -34,7 +40,6 @@ Public Class PiStandIn
 
     ' A new form opened on the stand-in's port as a person chooses it, showing the login prompt.
     Public Shared Function OpenForm() As FrmRasPiSCterm
-        WaitFor(Function() File.Exists(Port))
         Dim form As New FrmRasPiSCterm
         form.Show()
         form.ComboBox1.SelectedItem = Port
