@@ -44,14 +44,15 @@ Public Class FrmRasPiSCterm
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         With m
-            ' WParam carries the DBT code. Arrival and removal both rebuild the port lists.
-            If .WParam.ToInt32 = DBT_DEVICEARRIVAL Then
+            ' For WM_DEVICECHANGE, WParam carries the DBT code. Arrival and removal both rebuild the
+            ' port lists.
+            If .Msg = WM_DEVICECHANGE AndAlso .WParam.ToInt32 = DBT_DEVICEARRIVAL Then
                 'CMP arrive Message capture
                 Button1_Click(Button1, New EventArgs)  'COMPno Get Routine
 
             End If
 
-            If .WParam.ToInt32 = DBT_DEVICEREMOVECOMPLETE Then
+            If .Msg = WM_DEVICECHANGE AndAlso .WParam.ToInt32 = DBT_DEVICEREMOVECOMPLETE Then
                 'COMP Remove Message capture
                 Button1_Click(Button1, New EventArgs)  'COMPno Get Routine
                 ' Clearing the name closes the port through TextBox1_TextChanged.
@@ -225,9 +226,16 @@ Public Class FrmRasPiSCterm
         id = "pi"
         TextBox2.Text = id
         Button3_Click(Button3, New EventArgs)
-        ' A new login empties the pin list, so Button23 must run again before the LED buttons have
-        ' pins to index.
+        ' A new login empties the pin list and disables the LED buttons until Button23 runs again.
         ListBox4.Items.Clear()
+        Button15.Enabled = False
+        Button16.Enabled = False
+        Button17.Enabled = False
+        Button18.Enabled = False
+        Button19.Enabled = False
+        Button20.Enabled = False
+        Button21.Enabled = False
+        Button22.Enabled = False
 
     End Sub
 

@@ -49,6 +49,8 @@ Public Class JobTests
         wndProc.Invoke(form, {Message.Create(form.Handle, &H219, New IntPtr(&H8000), IntPtr.Zero)})
         Assert.Contains(Spare, Items(form.ComboBox1.Items))
         Assert.Equal("Port Open", form.Label1.Text)
+        wndProc.Invoke(form, {Message.Create(form.Handle, &H400, New IntPtr(&H8004), IntPtr.Zero)})
+        Assert.Equal("Port Open", form.Label1.Text)
         IO.File.Delete(Spare)
         wndProc.Invoke(form, {Message.Create(form.Handle, &H219, New IntPtr(&H8004), IntPtr.Zero)})
         Assert.DoesNotContain(Spare, Items(form.ListBox2.Items))
@@ -209,6 +211,8 @@ Public Class JobTests
         Dim form As FrmRasPiSCterm = GpioSetting()
         Assert.Equal({"22", "23", "24", "25"}, Items(form.ListBox4.Items))
         Assert.True(LedButtons(form).All(Function(b) b.Enabled))
+        form.Button10.PerformClick()
+        Assert.False(LedButtons(form).Any(Function(b) b.Enabled))
     End Sub
 
     <Fact>
