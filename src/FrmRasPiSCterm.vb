@@ -1,11 +1,11 @@
 Public Class FrmRasPiSCterm
 
 #Region "Declaration"
-    Private Alloc As Integer
-    Private sAlloc As String
+    Private portCount As Integer
+    Private portName As String
     Private i As Integer
     Private rcvByte As Integer
-    Private line1 As String
+    Private rcvChar As String
     Private getdata As Integer
     Private id As String
     Private ps As String
@@ -31,13 +31,13 @@ Public Class FrmRasPiSCterm
         ComboBox1.Items.Clear()
         ListBox2.Items.Clear()
         'シリアルポート名取得準備
-        Alloc = My.Computer.Ports.SerialPortNames.Count '接続可能なシリアルポートの数を取得
+        portCount = My.Computer.Ports.SerialPortNames.Count '接続可能なシリアルポートの数を取得
 
-        For i = 0 To Alloc - 1
+        For i = 0 To portCount - 1
             'シリアルポート数分繰り返す
-            sAlloc = My.Computer.Ports.SerialPortNames(i)    '接続可能なシリアルポート名を格納
-            ComboBox1.Items.Add(sAlloc)                      'シリアルボートコントロールにシリアルポートを追加
-            ListBox2.Items.Add(sAlloc)
+            portName = My.Computer.Ports.SerialPortNames(i)  '接続可能なシリアルポート名を格納
+            ComboBox1.Items.Add(portName)                    'シリアルボートコントロールにシリアルポートを追加
+            ListBox2.Items.Add(portName)
         Next
 
     End Sub
@@ -140,11 +140,11 @@ Public Class FrmRasPiSCterm
             Do While comm1.BytesToRead
                 getdata = 0
                 rcvByte = comm1.ReadByte                                                    'シリアル読込
-                line1 = Chr(rcvByte)                                                        '読込データ
+                rcvChar = Chr(rcvByte)                                                      '読込データ
                 ' A row ends at LF, after a # or $ prompt character, or at a space once the buffer
                 ' holds the login or password prompt, so prompts that wait for input are still
                 ' shown. Chr(13) is not special and stays in the row.
-                Select Case line1
+                Select Case rcvChar
                     Case Chr(10)
                         getdata = 1
                     Case Chr(32)
@@ -158,10 +158,10 @@ Public Class FrmRasPiSCterm
                         End If
 
                     Case "#"
-                        RcvLine = RcvLine + line1
+                        RcvLine = RcvLine + rcvChar
                         getdata = 1
                     Case "$"
-                        RcvLine = RcvLine + line1
+                        RcvLine = RcvLine + rcvChar
                         getdata = 1
                 End Select
 
@@ -178,7 +178,7 @@ Public Class FrmRasPiSCterm
                     Me.ListBox1.SelectedIndex = ListBox1.Items.Count - 1
                     RcvLine = ""
                 Else
-                    RcvLine = RcvLine + line1
+                    RcvLine = RcvLine + rcvChar
                 End If
             Loop
         End If
@@ -196,9 +196,9 @@ Public Class FrmRasPiSCterm
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim filename As String = "./gpio.txt"               'gpioファイル
-        Dim nn As Integer
-        nn = FreeFile()
-        FileOpen(nn, filename, OpenMode.Input)              'ファイルオープン
+        Dim fileNumber As Integer
+        fileNumber = FreeFile()
+        FileOpen(fileNumber, filename, OpenMode.Input)      'ファイルオープン
         System.Threading.Thread.Sleep(100)
 
         ComboBox2.Items.Clear()                             'コンボボックスのリストを全クリア
@@ -207,14 +207,14 @@ Public Class FrmRasPiSCterm
         ' Input reads comma- or line-separated fields, so "22,23" gives two entries, and empty
         ' fields are skipped. The file is looked up in the current directory, and FileOpen throws
         ' if it is missing.
-        While Not EOF(nn)
-            Input(nn, gpiodat)                              '読み込み
+        While Not EOF(fileNumber)
+            Input(fileNumber, gpiodat)                      '読み込み
             If gpiodat <> "" Then
                 ComboBox2.Items.Add(gpiodat)         'コンボボックスにgpio行を追加
                 ListBox3.Items.Add(gpiodat)
             End If
         End While
-        FileClose(nn)
+        FileClose(fileNumber)
     End Sub
 
     Private Sub ComboBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.TextChanged
