@@ -143,9 +143,9 @@ Public Class FrmRasPiSCterm
                 rcvChar = Chr(rcvByte)                                                      '読込データ
                 ' A row ends at LF, after a # or $ prompt character, or at a space once the buffer
                 ' holds the login or password prompt, so prompts that wait for input are still
-                ' shown. Chr(13) is not special and stays in the row.
+                ' shown. vbCr is not special and stays in the row.
                 Select Case rcvChar
-                    Case Chr(10)
+                    Case vbLf
                         getdata = 1
                     Case Chr(32)
                         If 0 <= RcvLine.IndexOf("raspberrypi login:") Then
