@@ -1,4 +1,4 @@
-' One test a job of shared/JOBS.md, through the form against the Raspberry Pi stand-in.
+' One test for each of the form's jobs, through the form against the Raspberry Pi stand-in.
 Public Class JobTests
     Implements IClassFixture(Of PiStandIn), IDisposable
 
